@@ -63,8 +63,8 @@ Partial Class SettingWebConfig
         DdlDBShopID.Items.Clear()
         If DdlDBShopID.Items.Count = 0 Then
             For intRow As Integer = 0 To dTbl.Rows.Count - 1 Step 1
-                DdlDBShopID.Items.Insert(intRow, dTbl(intRow).Item("ProductLevelName"))
-                DdlDBShopID.Items(intRow).Value = dTbl(intRow).Item("ProductLevelID")
+                DdlDBShopID.Items.Insert(intRow, dTbl.Rows(intRow).Item("ProductLevelName"))
+                DdlDBShopID.Items(intRow).Value = dTbl.Rows(intRow).Item("ProductLevelID")
             Next
         End If
     End Sub
