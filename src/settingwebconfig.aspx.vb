@@ -29,7 +29,7 @@ Partial Class SettingWebConfig
             objCnn = objDB.EstablishConnection(TxtDBServer.Text, TxtDBName.Text)
             ShopInfo()
         Catch ex As Exception
-            ClientScript.RegisterStartupScript(Me.GetType(), "myalert", "alert('" + System.Web.HttpUtility.JavaScriptStringEncode(ex.Message.ToString) + "');", True)
+            ClientScript.RegisterStartupScript(Me.GetType(), "myalert", "alert('" + System.Web.HttpUtility.JavaScriptStringEncode(ex.Message) + "');", True)
         End Try
 
         If DdlDBShopID.Items.Count > 0 Then
@@ -57,8 +57,7 @@ Partial Class SettingWebConfig
     End Sub
 
     Sub ShopInfo()
-        Dim dTbl As DataTable = New DataTable
-        dTbl = objDB.List("SELECT productlevelid,productlevelname FROM productlevel WHERE isinv=1 AND deleted=0 ORDER BY productlevelid", objCnn)
+        Dim dTbl As DataTable = objDB.List("SELECT productlevelid,productlevelname FROM productlevel WHERE isinv=1 AND deleted=0 ORDER BY productlevelid", objCnn)
 
         DdlDBShopID.Items.Clear()
         If DdlDBShopID.Items.Count = 0 Then
